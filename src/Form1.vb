@@ -883,6 +883,7 @@ l0:
         CheckBox1.Checked = AppSettings.Hogo
         CheckBox4.Checked = AppSettings.Tanten
         CheckBox5.Checked = AppSettings.Coment
+        CheckBox6.Checked = AppSettings.KeisenHogo
         Label3.Text = AppSettings.KaiRow
         Label13.Text = AppSettings.KaiCol
         Label4.Text = AppSettings.TRow
@@ -891,9 +892,9 @@ l0:
         Label9.Text = AppSettings.KikanTu
         Label23.Text = AppSettings.She2TRow
         Label22.Text = AppSettings.She2TCol
-        MotoSelRow = Label3.Text
-        MotoSelCol = Label13.Text
-        DataCnt = Label17.Text - Label4.Text
+        MotoSelRow = Val(Label3.Text)
+        MotoSelCol = Val(Label13.Text)
+        DataCnt = Val(Label17.Text) - Val(Label4.Text)
         Exit Sub
 
 L0:
@@ -982,6 +983,6 @@ L0:
     End Sub
 
     Private Sub CheckBox6_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox6.CheckedChanged
-        AppSettings.Hogo = CheckBox6.Checked
+        AppSettings.KeisenHogo = CheckBox6.Checked
     End Sub
 End Class
