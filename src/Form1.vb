@@ -766,7 +766,7 @@ l0:
             Dim Sei As String
             all_len = OpenFileDialog1.FileName.Length
             fine_len = OpenFileDialog1.FileName.LastIndexOf("\")
-            Sei = OpenFileDialog1.FileName.Substring(fine_len + 1, all_len - fine_len - 5)
+            Sei = OpenFileDialog1.FileName.Substring(fine_len + 1, all_len - fine_len - 6)
             Label2.Text = Sei
             xlsheet = CType(xlApp.Worksheets(1), Microsoft.Office.Interop.Excel.Worksheet)
             xlsheet.Application.Visible = True

@@ -17,6 +17,8 @@ Public Class Program
     Public Sub New()
         IO.Directory.CreateDirectory(Folder)
         Environment.CurrentDirectory = Folder
+        ' Each start of the program begins with the globals of a new process.
+        GetType(Form1).Assembly.GetType("WindowsApplication1.Module1").GetField("AppSettings").SetValue(Nothing, New Settings)
     End Sub
 
     ' Starts the program; with settings, as a later start whose config file holds them.
@@ -47,7 +49,7 @@ Public Class Program
         Dim dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
         If dialog Is Nothing Then Return
         If Answers.Count = 0 OrElse Answers.Peek()(0) <> dialog.Text Then
-            Seen.Add("?" & dialog.Text & ": " & String.Join(" ", Controls(dialog).Select(Function(c) c.Text)))
+            Seen.Add("?" & dialog.Text)
             dialog.DialogResult = DialogResult.Cancel
             Return
         End If
@@ -94,7 +96,7 @@ Public Class Program
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Form IsNot Nothing Then Form.Close()
+        If Form IsNot Nothing AndAlso Not Form.IsDisposed Then Form.Close()
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next

@@ -227,7 +227,7 @@ Namespace Microsoft.Office.Interop.Excel
             Get
                 Dim style As Integer
                 If Range.Sheet.Cell(Range.Row1, Range.Col1).Borders.TryGetValue(Index, style) Then Return style
-                Return XlLineStyle.xlLineStyleNone
+                Return CInt(XlLineStyle.xlLineStyleNone)
             End Get
             Set(value As Object)
                 For Each c In New Range(Range.Sheet, Range.Row1, Range.Col1, Range.Row2, Range.Col1).EachCell()

@@ -44,6 +44,10 @@ Namespace Microsoft.Office.Interop.Excel
             App.ActiveSheet = CType(Tabs.SelectedTab.Tag, Worksheet)
         End Sub
 
+        Private Sub SheetWindow_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+            Timer1.Dispose()
+        End Sub
+
         ' The window shows each change: column widths and cells are taken anew from the sheet.
         Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
             If Tabs.SelectedTab Is Nothing Then Return
