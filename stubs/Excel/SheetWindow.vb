@@ -14,10 +14,11 @@ Namespace Microsoft.Office.Interop.Excel
         Friend Sub New(app As Application)
             Me.App = app
             Text = app.Book.Name & " - Excel"
-            Size = New Size(900, 500)
+            StartPosition = FormStartPosition.Manual
+            SetBounds(420, 0, 860, 560)
             Controls.Add(Tabs)
             For Each sheet In app.Book.Sheets
-                Dim grid As New DataGridView With {.Dock = DockStyle.Fill, .VirtualMode = True, .ReadOnly = True, .Tag = sheet,
+                Dim grid As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .Tag = sheet,
                     .AllowUserToAddRows = False, .AllowUserToResizeRows = False, .RowHeadersWidth = 56, .ColumnCount = 150}
                 grid.RowTemplate.Height = CInt(Worksheet.RowHeight * PixelsPerPoint)
                 grid.RowCount = 300
@@ -29,7 +30,6 @@ Namespace Microsoft.Office.Interop.Excel
                 For Each row As DataGridViewRow In grid.Rows
                     row.HeaderCell.Value = CStr(row.Index + 1)
                 Next
-                AddHandler grid.CellValueNeeded, AddressOf CellValueNeeded
                 AddHandler grid.CellPainting, AddressOf CellPainting
                 AddHandler grid.Paint, AddressOf PaintLines
                 AddHandler grid.SelectionChanged, AddressOf SelectionChanged
@@ -62,11 +62,7 @@ Namespace Microsoft.Office.Interop.Excel
             Return CType(CType(grid, Control).Tag, Worksheet)
         End Function
 
-        Private Sub CellValueNeeded(sender As Object, e As DataGridViewCellValueEventArgs)
-            e.Value = SheetOf(sender).Cell(e.RowIndex + 1, e.ColumnIndex + 1).Value
-        End Sub
-
-        ' The Gray25 pattern as a gray fill, and the left border in its line style.
+        ' The value, the Gray25 pattern as a gray fill, and the left border in its line style.
         Private Sub CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs)
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim cell = SheetOf(sender).Cell(e.RowIndex + 1, e.ColumnIndex + 1)
@@ -76,7 +72,13 @@ Namespace Microsoft.Office.Interop.Excel
                     e.Graphics.FillRectangle(brush, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width - 1, e.CellBounds.Height - 1)
                 End Using
             End If
-            e.PaintContent(e.ClipBounds)
+            If (e.State And DataGridViewElementStates.Selected) <> 0 Then
+                e.Graphics.FillRectangle(Brushes.LightSkyBlue, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width - 1, e.CellBounds.Height - 1)
+            End If
+            Using format As New StringFormat With {.LineAlignment = StringAlignment.Center}
+                If cell.HorizontalAlignment = XlHAlign.xlHAlignCenter Then format.Alignment = StringAlignment.Center
+                e.Graphics.DrawString(CStr(cell.Value), e.CellStyle.Font, Brushes.Black, e.CellBounds, format)
+            End Using
             Dim style As Integer
             If cell.Borders.TryGetValue(XlBordersIndex.xlEdgeLeft, style) AndAlso style <> XlLineStyle.xlLineStyleNone Then
                 Using pen As New Pen(Color.Black)
