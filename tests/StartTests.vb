@@ -42,8 +42,9 @@ Public Class StartTests
     Private Function RunProgram(ParamArray keys As String()) As Integer
         Dim start As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WindowsApplication1.exe") & """") With {.UseShellExecute = False}
         Using child = Process.Start(start)
+            Threading.Thread.Sleep(5000)
             For Each key In keys
-                Threading.Thread.Sleep(4000)
+                Threading.Thread.Sleep(3000)
                 Process.Start("xdotool", key).WaitForExit()
             Next
             Dim ended = child.WaitForExit(15000)
