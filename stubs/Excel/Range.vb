@@ -141,9 +141,7 @@ Namespace Microsoft.Office.Interop.Excel
         Friend Iterator Function EachCell() As IEnumerable(Of Cell)
             For r = Row1 To Row2
                 For c = Col1 To Col2
-                    Dim key = r & "," & c
-                    If Not Sheet.CellData.ContainsKey(key) Then Sheet.CellData(key) = New Cell
-                    Yield Sheet.CellData(key)
+                    Yield Sheet.StoredCell(r, c)
                 Next
             Next
         End Function

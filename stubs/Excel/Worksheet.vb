@@ -5,7 +5,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' Width in points = ColumnWidth * WidthFactor; every row has the default height.
         Friend Const WidthFactor As Double = 6, RowHeight As Double = 15, DefaultColumnWidth As Double = 8
         Friend Name As String
-        Friend ReadOnly CellData As New Dictionary(Of String, Cell)
+        Private ReadOnly CellData As New Dictionary(Of String, Cell)
         Friend ReadOnly ColumnWidths As New Dictionary(Of Integer, Double)
         Friend Selection, ActiveCell As Range
         Public ReadOnly Property Application As Application
@@ -30,6 +30,13 @@ Namespace Microsoft.Office.Interop.Excel
             Return If(CellData.TryGetValue(row & "," & col, found), found, New Cell)
         End Function
 
+        ' A cell to write: kept from its first write on.
+        Friend Function StoredCell(row As Integer, col As Integer) As Cell
+            Dim key = row & "," & col
+            If Not CellData.ContainsKey(key) Then CellData(key) = New Cell
+            Return CellData(key)
+        End Function
+
         Friend Function ColumnWidth(col As Integer) As Double
             Return If(ColumnWidths.ContainsKey(col), ColumnWidths(col), DefaultColumnWidth)
         End Function
@@ -47,7 +54,8 @@ Namespace Microsoft.Office.Interop.Excel
             While Left(col + 1) <= x + 0.01
                 col += 1
             End While
-            Return New Range(Me, Int((y + 0.01) / RowHeight) + 1, col, Int((y + 0.01) / RowHeight) + 1, col)
+            Dim row = Int((y + 0.01) / RowHeight) + 1
+            Return New Range(Me, row, col, row, col)
         End Function
     End Class
 
