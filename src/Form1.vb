@@ -3,7 +3,7 @@ Imports Microsoft.Office.Interop.Excel
 Public Class Form1
     Private XLSdir As String
     Private XLSfullpath As String
-    Private xlApp As New Microsoft.Office.Interop.Excel.Application
+    Private xlApp As Microsoft.Office.Interop.Excel.Application
     Private xlBook As Workbook
     Private xlsheet As Worksheet
 
@@ -181,22 +181,25 @@ l0:
 
             'スケジュールラインの開始、終点の座標 計算例えば、"I:B" まで計算
 
-            ColKata = xlApp.Columns(Col1 - 1).Address(False, False)
-            KeisenOdd = InStr(ColKata, ":")
-            ColAdr = Mid(ColKata, KeisenOdd + 1)
-
             '開始座標と終点座標の取得（エクセルセルで返される）
             If Col1 = 1 Then
                 c3 = 0
             Else
+                ColKata = xlApp.Columns(Col1 - 1).Address(False, False)
+                KeisenOdd = InStr(ColKata, ":")
+                ColAdr = Mid(ColKata, KeisenOdd + 1)
                 c3 = xlApp.Columns("A" & ":" & ColAdr).width
             End If
             d1 = xlApp.Rows("1" & ":" & Row1).Height
 
-            ColKata = xlApp.Columns(Col2 - 1).Address(False, False)
-            KeisenOdd = InStr(ColKata, ":")
-            ColAdr = Mid(ColKata, KeisenOdd + 1)
-            d2 = xlApp.Columns("A" & ":" & ColAdr).Width + xlApp.Cells(Row2, Col2).Width
+            If Col2 = 1 Then
+                d2 = xlApp.Cells(Row2, Col2).Width
+            Else
+                ColKata = xlApp.Columns(Col2 - 1).Address(False, False)
+                KeisenOdd = InStr(ColKata, ":")
+                ColAdr = Mid(ColKata, KeisenOdd + 1)
+                d2 = xlApp.Columns("A" & ":" & ColAdr).Width + xlApp.Cells(Row2, Col2).Width
+            End If
 
             RowNo = rectaNo() 'スケジュールライン番号（行番号）割り当て
 
@@ -294,7 +297,7 @@ l0:
 
         result = MessageBox.Show("スケジュールのシートをアクティブにして実行して下さい。" & vbCr & _
                  "集計結果をSheet2に表示させます。" & vbCr & _
-                 "その際、Sheet2の一部は上書きされますので注意してください。", "注意")
+                 "その際、Sheet2の一部は上書きされますので注意してください。", "注意", System.Windows.Forms.MessageBoxButtons.OKCancel)
         If result = DialogResult.Cancel Then Exit Sub
 
         atsCnt = 0 'ラインが検索された場合のインデックス
@@ -760,6 +763,8 @@ l0:
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         OpenFileDialog1.Filter = "Excel files (*.xlsx)|*.xlsx"
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
+            Call MRComObject(xlsheet)
+            Call MRComObject(xlApp)
             xlApp = CreateObject("Excel.Application", "")
             xlApp.Workbooks.Open(OpenFileDialog1.FileName)
             Dim all_len, fine_len As Integer
@@ -947,7 +952,7 @@ L0:
     End Sub
 
     Private Sub Form1_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
-        ObjMutex.Close()
+        If ObjMutex IsNot Nothing Then ObjMutex.Close()
         Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(Settings))
         Dim fs As New IO.FileStream(FileConfg, System.IO.FileMode.Create)
         serializer.Serialize(fs, AppSettings)

@@ -182,6 +182,12 @@ Public Class JobTests
         Assert.Equal("myRect2,打合せ", Shapes()(1).Name)
         Assert.NotEqual(Microsoft.Office.Core.MsoArrowheadStyle.msoArrowheadOval, Shapes()(1).Line.EndArrowheadStyle)
         Assert.Null(Cells(10, 7).Value)
+        ' From column A: a block, and a single cell.
+        Program.Excel.Range(Cells(12, 1), Cells(12, 4)).Select()
+        Program.Click("Button3", {"コメント", "打合せ", "OK"})
+        Program.Excel.Range(Cells(14, 1), Cells(14, 1)).Select()
+        Program.Click("Button3", {"コメント", "打合せ", "OK"})
+        Assert.Equal({1, 5, 1, 2}, {Shapes()(2).TopLeftCell.Column, Shapes()(2).BottomRightCell.Column, Shapes()(3).TopLeftCell.Column, Shapes()(3).BottomRightCell.Column})
         Program.Form.Close()
         Assert.Contains("<F4Combo>会議,打合せ,</F4Combo>", IO.File.ReadAllText("C:\Schedule Line_ver1.3.config"))
     End Sub
@@ -207,6 +213,8 @@ Public Class JobTests
         Program.Excel.Range(Cells(12, 10), Cells(12, 12)).Select()
         Program.Click("Button3", {"コメント", "打合せ", "OK"})
 
+        Program.Click("Button6", {"注意", Nothing, "Cancel"})
+        Assert.Null(Program.Excel.Worksheets("Sheet2").Cells(2, 2).Value)
         Program.Click("Button6", {"注意", Nothing, "OK"}, {"確認", Nothing, "OK"})
         Dim sheet2 = Program.Excel.Worksheets("Sheet2")
         Assert.Equal(New Object() {8.0, #3/5/2011#, #3/11/2011#, 7.0, 2.0, "会議", "破線１"},

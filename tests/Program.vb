@@ -57,7 +57,14 @@ Public Class Program
         Seen.Add(answer(0))
         Dim box = Controls(dialog).FirstOrDefault(Function(c) TypeOf c Is TextBox OrElse TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle <> ComboBoxStyle.DropDownList)
         If answer(1) IsNot Nothing Then box.Text = answer(1)
-        CType(Controls(dialog).First(Function(c) TypeOf c Is Button AndAlso c.Text = answer(2)), Button).PerformClick()
+        Dim button = Controls(dialog).OfType(Of Button).FirstOrDefault(Function(c) c.Text = answer(2))
+        If button IsNot Nothing Then
+            button.PerformClick()
+        Else
+            ' A button that the dialog lacks: marked as not expected, and the dialog is closed.
+            Seen.Add("?" & answer(2))
+            dialog.DialogResult = DialogResult.Cancel
+        End If
     End Sub
 
     Private Shared Function Controls(parent As Control) As IEnumerable(Of Control)
