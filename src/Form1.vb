@@ -337,19 +337,19 @@ l0:
                         strLine(ats(atsCnt)) = .Line.DashStyle
                         str3 = strLine(ats(atsCnt))
                         Select Case str3
-                            Case 1
+                            Case MsoLineDashStyle.msoLineSolid
                                 hyo(ats(atsCnt), 4) = "実線"
-                            Case 10
+                            Case MsoLineDashStyle.msoLineSysDash
                                 hyo(ats(atsCnt), 4) = "破線１"
-                            Case 5
+                            Case MsoLineDashStyle.msoLineDashDot
                                 hyo(ats(atsCnt), 4) = "一点鎖線１"
-                            Case 9
+                            Case MsoLineDashStyle.msoLineLongDashDotDot
                                 hyo(ats(atsCnt), 4) = "二点鎖線"
-                            Case 3
+                            Case MsoLineDashStyle.msoLineRoundDot
                                 hyo(ats(atsCnt), 4) = "点線"
-                            Case 7
+                            Case MsoLineDashStyle.msoLineLongDash
                                 hyo(ats(atsCnt), 4) = "破線２"
-                            Case 8
+                            Case MsoLineDashStyle.msoLineLongDashDot
                                 hyo(ats(atsCnt), 4) = "一点鎖線２"
                         End Select
 
@@ -711,7 +711,6 @@ l0:
         dt = DateValue(myDay)
         dt = DateAdd("m", Mkikan, myDay)
         dkikan = DateDiff("d", myDay, dt)
-        Dim strPattern As Double = -4124
         For i = 0 To dkikan - 1
             For my = 1 To DataCnt
                 With xlApp.Cells(MotoSelRow + my, MotoSelCol + i).Interior
@@ -727,7 +726,7 @@ l0:
                             Case 7
                                 If CheckBox2.Checked Then str_week = True
                         End Select
-                        If str_week = True Then .Pattern = strPattern
+                        If str_week = True Then .Pattern = XlPattern.xlPatternGray25
                     End If
                 End With
             Next
