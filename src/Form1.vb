@@ -285,12 +285,10 @@ l0:
         Dim hyo(100, 4) As String
         Dim OutCol As Integer
         Dim OutNum, myCnt As Integer
-        Dim LenODD, KeisenOdd, ColSa, atsCnt As Integer
+        Dim KeisenOdd, ColSa, atsCnt As Integer
         Dim dt2, dt4 As Integer
         Dim dt(100, 1) As DateTime
-        Dim strLine(100) As String
-        Dim strKata(100) As String
-        Dim str3, str4, strW As String
+        Dim str4, strW As String
         Dim Buf1 As Integer
         Dim shp As Microsoft.Office.Interop.Excel.Shape
         On Error GoTo l0
@@ -301,13 +299,11 @@ l0:
         If result = DialogResult.Cancel Then Exit Sub
 
         atsCnt = 0 'ラインが検索された場合のインデックス
-        LenODD = 0
         i = 0
         For Each shp In (xlApp.ActiveSheet.Shapes)
             With shp
                 If .Type = MsoShapeType.msoLine Then
-                    LenODD = .Name.Length
-                    strW = .Name.Substring(0, LenODD)
+                    strW = .Name
                     KeisenOdd = strW.IndexOf(",")
                     If KeisenOdd <> -1 Then
                         str4 = strW.Substring(0, KeisenOdd)
@@ -330,13 +326,11 @@ l0:
                             Next
                         End If
                         hyo(ats(atsCnt), 0) = row - 1
-                        dt(ats(atsCnt), 0) = DateValue(DateValue(myDay).AddDays(col - MotoSelCol))
-                        dt(ats(atsCnt), 1) = DateValue(DateValue(dt(ats(atsCnt), 0)).AddDays(ColSa - 1))
+                        dt(ats(atsCnt), 0) = DateValue(myDay).AddDays(col - MotoSelCol)
+                        dt(ats(atsCnt), 1) = dt(ats(atsCnt), 0).AddDays(ColSa - 1)
                         hyo(ats(atsCnt), 1) = ColSa
-                        hyo(ats(atsCnt), 3) = strW.Substring(KeisenOdd + 1, LenODD - KeisenOdd - 1)
-                        strLine(ats(atsCnt)) = .Line.DashStyle
-                        str3 = strLine(ats(atsCnt))
-                        Select Case str3
+                        hyo(ats(atsCnt), 3) = strW.Substring(KeisenOdd + 1)
+                        Select Case .Line.DashStyle
                             Case MsoLineDashStyle.msoLineSolid
                                 hyo(ats(atsCnt), 4) = "実線"
                             Case MsoLineDashStyle.msoLineSysDash
@@ -366,7 +360,6 @@ l0:
                     End If 'スケジュールラインの場合
                 End If 'ラインの場合
             End With
-10:
         Next
 
         dt2 = CInt(Label23.Text)
@@ -385,7 +378,6 @@ l0:
                     Next
                     dt2 = dt2 + 1
                 End If
-15:
             Next
         End With
         MessageBox.Show("終了しました。", "確認")
@@ -425,7 +417,7 @@ l0:
     'スケジュールラインの数を調べる
     Public Function rectaNo()
         Dim shp As Microsoft.Office.Interop.Excel.Shape
-        Dim xiao, len, kugiri As Integer
+        Dim xiao, kugiri As Integer
         Dim rectName As String
         Dim myRect(100) As Integer
         On Error GoTo l0
@@ -434,8 +426,7 @@ l0:
             With shp
                 If .Type = MsoShapeType.msoLine Then
                     If .Name.Substring(0, 6) = "myRect" Then
-                        len = .Name.Length
-                        rectName = .Name.Substring(0, len)
+                        rectName = .Name
                         kugiri = rectName.IndexOf(",")
 
                         'スケジュールラインの名をmyRect＋数字(1-100)の場声だけを処理する
@@ -502,8 +493,6 @@ l0:
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         On Error GoTo l0
         Dim i, myCol As Integer
-        Dim iro As Double
-        iro = XlPattern.xlPatternGray25
 
         Do
             myCol = 0
@@ -513,7 +502,7 @@ l0:
                 With xlApp.Cells(MotoSelRow + i, myCol).Interior
 
                     If .Pattern.ToString = XlPattern.xlPatternNone Then
-                        .Pattern = iro
+                        .Pattern = XlPattern.xlPatternGray25
                     ElseIf .Pattern.ToString = XlPattern.xlPatternGray25 Then
                         .Pattern = XlPattern.xlPatternNone
                     End If
@@ -552,7 +541,6 @@ l0:
         Dim dt As DateTime
         Dim i, j As Integer
 
-        dt = DateValue(myDay)
         dt = DateAdd("m", Mkikan, myDay)
         dkikan = DateDiff("d", myDay, dt)
 
@@ -629,7 +617,6 @@ l0:
         Dim my, i As Integer
 
         'カレンダーの使った日付
-        dt = DateValue(myDay)
         dt = DateAdd("m", Mkikan, myDay)
         dkikan = DateDiff("d", myDay, dt)
 
@@ -708,7 +695,6 @@ l0:
         Dim str_week As Boolean
         '日付の初期設定
         Dim dt As DateTime
-        dt = DateValue(myDay)
         dt = DateAdd("m", Mkikan, myDay)
         dkikan = DateDiff("d", myDay, dt)
         For i = 0 To dkikan - 1
@@ -738,7 +724,7 @@ l0:
 
     'フォーム3の表示
     'フォーム4はデータ取得用
-    Private Function Kform3(StrText As String, StrLabel As String, BotStyle As Integer) As Integer
+    Private Sub Kform3(StrText As String, StrLabel As String, BotStyle As Integer)
         Select Case BotStyle
             Case 1
                 Appform3.Button1.Visible = True
@@ -757,7 +743,7 @@ l0:
         Appform3.Label1.Text = StrLabel
         Appform3.Text = StrText 'フォーム3のテキストプロパティ
         Appform3.ShowDialog()
-    End Function
+    End Sub
 
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         OpenFileDialog1.Filter = "Excel files (*.xlsx)|*.xlsx"
@@ -781,7 +767,6 @@ l0:
         Dim dt As String
         Dim FilePath As String
         Dim ConfgName As String
-        Dim AppForm1 As New Form1
         Dim AppForm2 As New Form2
 
         ConfgName = "\Schedule Line_ver1.3.config"
