@@ -172,10 +172,10 @@ l0:
             Col2 = .Columns(.Columns.Count).Column
         End With
         If Row1 = Row2 Then
-            Dim ColSa, RowNo, KeisenOdd As Integer
+            Dim ColSa, RowNo, kugiri As Integer
             Dim myRect As String
             Dim ColKata, ColAdr As String
-            Dim c3, d2, d1 As Single
+            Dim BeginX, EndX, LineY As Single
 
             ColSa = Col2 - Col1 + 1 'スケジュールラインの標準セル幅設定
 
@@ -183,22 +183,22 @@ l0:
 
             '開始座標と終点座標の取得（エクセルセルで返される）
             If Col1 = 1 Then
-                c3 = 0
+                BeginX = 0
             Else
                 ColKata = xlApp.Columns(Col1 - 1).Address(False, False)
-                KeisenOdd = InStr(ColKata, ":")
-                ColAdr = Mid(ColKata, KeisenOdd + 1)
-                c3 = xlApp.Columns("A" & ":" & ColAdr).width
+                kugiri = InStr(ColKata, ":")
+                ColAdr = Mid(ColKata, kugiri + 1)
+                BeginX = xlApp.Columns("A" & ":" & ColAdr).width
             End If
-            d1 = xlApp.Rows("1" & ":" & Row1).Height
+            LineY = xlApp.Rows("1" & ":" & Row1).Height
 
             If Col2 = 1 Then
-                d2 = xlApp.Cells(Row2, Col2).Width
+                EndX = xlApp.Cells(Row2, Col2).Width
             Else
                 ColKata = xlApp.Columns(Col2 - 1).Address(False, False)
-                KeisenOdd = InStr(ColKata, ":")
-                ColAdr = Mid(ColKata, KeisenOdd + 1)
-                d2 = xlApp.Columns("A" & ":" & ColAdr).Width + xlApp.Cells(Row2, Col2).Width
+                kugiri = InStr(ColKata, ":")
+                ColAdr = Mid(ColKata, kugiri + 1)
+                EndX = xlApp.Columns("A" & ":" & ColAdr).Width + xlApp.Cells(Row2, Col2).Width
             End If
 
             RowNo = rectaNo() 'スケジュールライン番号（行番号）割り当て
@@ -219,7 +219,7 @@ l0:
             End If
 
             If CheckBox4.Checked = True Then
-                With xlApp.ActiveSheet.Shapes.AddLine(c3, d1, d2, d1)
+                With xlApp.ActiveSheet.Shapes.AddLine(BeginX, LineY, EndX, LineY)
                     .Name = myRect
 
                     '標準会議の線種、矢先設定
@@ -246,7 +246,7 @@ l0:
                 End With
             Else
                 '端点は点でない場合
-                With xlApp.ActiveSheet.Shapes.AddLine(c3, d1, d2, d1)
+                With xlApp.ActiveSheet.Shapes.AddLine(BeginX, LineY, EndX, LineY)
                     .line.Weight = 1.5
                     .Name = myRect
 
@@ -281,15 +281,15 @@ l0:
     'スケジュールライン集計
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim result As DialogResult
-        Dim ats(100), row, col, i As Integer
+        Dim lineNo(100), row, col, i As Integer
         Dim hyo(100, 4) As String
         Dim OutCol As Integer
         Dim OutNum, myCnt As Integer
-        Dim KeisenOdd, ColSa, atsCnt As Integer
-        Dim dt2, dt4 As Integer
+        Dim kugiri, ColSa, lineCnt As Integer
+        Dim She2Row, She2Col As Integer
         Dim dt(100, 1) As DateTime
         Dim str4, strW As String
-        Dim Buf1 As Integer
+        Dim j As Integer
         Dim shp As Microsoft.Office.Interop.Excel.Shape
         On Error GoTo l0
 
@@ -298,26 +298,26 @@ l0:
                  "その際、Sheet2の一部は上書きされますので注意してください。", "注意", System.Windows.Forms.MessageBoxButtons.OKCancel)
         If result = DialogResult.Cancel Then Exit Sub
 
-        atsCnt = 0 'ラインが検索された場合のインデックス
+        lineCnt = 0 'ラインが検索された場合のインデックス
         i = 0
         For Each shp In (xlApp.ActiveSheet.Shapes)
             With shp
                 If .Type = MsoShapeType.msoLine Then
                     strW = .Name
-                    KeisenOdd = strW.IndexOf(",")
-                    If KeisenOdd <> -1 Then
-                        str4 = strW.Substring(0, KeisenOdd)
+                    kugiri = strW.IndexOf(",")
+                    If kugiri <> -1 Then
+                        str4 = strW.Substring(0, kugiri)
                         If str4.Substring(0, 6) = "myRect" Then
-                            ats(atsCnt) = CInt(str4.Remove(0, 6))
-                            If i < ats(atsCnt) Then i = ats(atsCnt)
+                            lineNo(lineCnt) = CInt(str4.Remove(0, 6))
+                            If i < lineNo(lineCnt) Then i = lineNo(lineCnt)
                         End If
                         col = .TopLeftCell.Column
                         row = .TopLeftCell.Row
                         ColSa = .BottomRightCell.Column - col
-                        If atsCnt <> 0 Then
-                            For Buf1 = 0 To atsCnt - 1
-                                If ats(Buf1) = ats(atsCnt) Then
-                                    MessageBox.Show(hyo(ats(Buf1), 0) & "行と" & row - 1 & "行に同じ名前(" & str4 & ")のラインが存在します" & vbCr & _
+                        If lineCnt <> 0 Then
+                            For j = 0 To lineCnt - 1
+                                If lineNo(j) = lineNo(lineCnt) Then
+                                    MessageBox.Show(hyo(lineNo(j), 0) & "行と" & row - 1 & "行に同じ名前(" & str4 & ")のラインが存在します" & vbCr & _
                                                   "どちらかを削除してください。なお、ラインをコピーすると同じ名前のラインが" & vbCr & _
                                                   "作成されますのでコピーは避けてください。", "終了")
                                     MRComObject(shp)
@@ -325,26 +325,26 @@ l0:
                                 End If
                             Next
                         End If
-                        hyo(ats(atsCnt), 0) = row - 1
-                        dt(ats(atsCnt), 0) = DateValue(myDay).AddDays(col - MotoSelCol)
-                        dt(ats(atsCnt), 1) = dt(ats(atsCnt), 0).AddDays(ColSa - 1)
-                        hyo(ats(atsCnt), 1) = ColSa
-                        hyo(ats(atsCnt), 3) = strW.Substring(KeisenOdd + 1)
+                        hyo(lineNo(lineCnt), 0) = row - 1
+                        dt(lineNo(lineCnt), 0) = DateValue(myDay).AddDays(col - MotoSelCol)
+                        dt(lineNo(lineCnt), 1) = dt(lineNo(lineCnt), 0).AddDays(ColSa - 1)
+                        hyo(lineNo(lineCnt), 1) = ColSa
+                        hyo(lineNo(lineCnt), 3) = strW.Substring(kugiri + 1)
                         Select Case .Line.DashStyle
                             Case MsoLineDashStyle.msoLineSolid
-                                hyo(ats(atsCnt), 4) = "実線"
+                                hyo(lineNo(lineCnt), 4) = "実線"
                             Case MsoLineDashStyle.msoLineSysDash
-                                hyo(ats(atsCnt), 4) = "破線１"
+                                hyo(lineNo(lineCnt), 4) = "破線１"
                             Case MsoLineDashStyle.msoLineDashDot
-                                hyo(ats(atsCnt), 4) = "一点鎖線１"
+                                hyo(lineNo(lineCnt), 4) = "一点鎖線１"
                             Case MsoLineDashStyle.msoLineLongDashDotDot
-                                hyo(ats(atsCnt), 4) = "二点鎖線"
+                                hyo(lineNo(lineCnt), 4) = "二点鎖線"
                             Case MsoLineDashStyle.msoLineRoundDot
-                                hyo(ats(atsCnt), 4) = "点線"
+                                hyo(lineNo(lineCnt), 4) = "点線"
                             Case MsoLineDashStyle.msoLineLongDash
-                                hyo(ats(atsCnt), 4) = "破線２"
+                                hyo(lineNo(lineCnt), 4) = "破線２"
                             Case MsoLineDashStyle.msoLineLongDashDot
-                                hyo(ats(atsCnt), 4) = "一点鎖線２"
+                                hyo(lineNo(lineCnt), 4) = "一点鎖線２"
                         End Select
 
                         myCnt = 0
@@ -355,28 +355,28 @@ l0:
                                 End If
                             End With
                         Next
-                        hyo(ats(atsCnt), 2) = myCnt
-                        atsCnt = atsCnt + 1
+                        hyo(lineNo(lineCnt), 2) = myCnt
+                        lineCnt = lineCnt + 1
                     End If 'スケジュールラインの場合
                 End If 'ラインの場合
             End With
         Next
 
-        dt2 = CInt(Label23.Text)
-        dt4 = CInt(Label22.Text)
+        She2Row = CInt(Label23.Text)
+        She2Col = CInt(Label22.Text)
 
         With xlApp.Worksheets("Sheet2")
             For OutNum = 1 To i
                 If hyo(OutNum, 0) = "" Then
                 Else
-                    .cells(dt2, dt4).value = hyo(OutNum, 0)
+                    .cells(She2Row, She2Col).value = hyo(OutNum, 0)
                     For OutCol = 1 To 2
-                        .cells(dt2, OutCol + dt4).value = dt(OutNum, OutCol - 1)
+                        .cells(She2Row, OutCol + She2Col).value = dt(OutNum, OutCol - 1)
                     Next
                     For OutCol = 1 To 4
-                        .cells(dt2, OutCol + 2 + dt4).value = hyo(OutNum, OutCol)
+                        .cells(She2Row, OutCol + 2 + She2Col).value = hyo(OutNum, OutCol)
                     Next
-                    dt2 = dt2 + 1
+                    She2Row = She2Row + 1
                 End If
             Next
         End With
@@ -417,7 +417,7 @@ l0:
     'スケジュールラインの数を調べる
     Public Function rectaNo()
         Dim shp As Microsoft.Office.Interop.Excel.Shape
-        Dim xiao, kugiri As Integer
+        Dim i, kugiri As Integer
         Dim rectName As String
         Dim myRect(100) As Integer
         On Error GoTo l0
@@ -431,9 +431,9 @@ l0:
 
                         'スケジュールラインの名をmyRect＋数字(1-100)の場声だけを処理する
                         rectName = rectName.Substring(0, kugiri)
-                        For xiao = 1 To 100
-                            If rectName = "myRect" & xiao Then
-                                myRect(xiao) = 1
+                        For i = 1 To 100
+                            If rectName = "myRect" & i Then
+                                myRect(i) = 1
 
                                 '割り当て済みがフラグで示す
                                 Exit For
@@ -444,9 +444,9 @@ l0:
             End With
         Next
 
-        For xiao = 1 To 100
-            If myRect(xiao) = 0 Then
-                rectaNo = xiao
+        For i = 1 To 100
+            If myRect(i) = 0 Then
+                rectaNo = i
                 Exit For
             End If
         Next
@@ -612,7 +612,7 @@ l0:
         On Error GoTo l0
 
         Dim myRange1, myRange2 As Microsoft.Office.Interop.Excel.Range
-        Dim strDate4 As String
+        Dim strKeisen As String
         Dim dt, ni As DateTime
         Dim my, i As Integer
 
@@ -621,17 +621,17 @@ l0:
         dkikan = DateDiff("d", myDay, dt)
 
         For i = 1 To dkikan - 1
-            strDate4 = ""
+            strKeisen = ""
             ni = DateValue(myDay)
             Select Case Day(ni.AddDays(i))
                 Case 1
-                    strDate4 = ComboBox3.Text
+                    strKeisen = ComboBox3.Text
                 Case 11
-                    strDate4 = ComboBox2.Text
+                    strKeisen = ComboBox2.Text
                 Case 21
-                    strDate4 = ComboBox2.Text
+                    strKeisen = ComboBox2.Text
                 Case Else
-                    strDate4 = ComboBox1.Text
+                    strKeisen = ComboBox1.Text
 
             End Select
 
@@ -643,7 +643,7 @@ l0:
                         .LineStyle.ToString = XlLineStyle.xlDouble Or _
                          .LineStyle.ToString = XlLineStyle.xlLineStyleNone Then
                             .LineStyle = XlLineStyle.xlLineStyleNone
-                            Select Case strDate4
+                            Select Case strKeisen
                                 Case "破線"
                                     .LineStyle = XlLineStyle.xlDash
                                 Case "点線"
@@ -661,7 +661,7 @@ l0:
                 myRange2 = xlApp.Cells(MotoSelRow + DataCnt, MotoSelCol + i)
                 With xlApp.Range(myRange1, myRange2).Borders(XlBordersIndex.xlEdgeLeft)
 
-                    Select Case strDate4
+                    Select Case strKeisen
                         Case "破線"
                             .LineStyle = XlLineStyle.xlDash
                         Case "点線"
@@ -692,7 +692,7 @@ l0:
         On Error GoTo l0
 
         Dim i, my As Integer
-        Dim str_week As Boolean
+        Dim weekend As Boolean
         '日付の初期設定
         Dim dt As DateTime
         dt = DateAdd("m", Mkikan, myDay)
@@ -705,14 +705,14 @@ l0:
                     End If
 
                     If .Pattern = XlPattern.xlPatternNone Then
-                        str_week = False
+                        weekend = False
                         Select Case Weekday(DateValue(myDay).AddDays(i))
                             Case 1
-                                If CheckBox3.Checked Then str_week = True
+                                If CheckBox3.Checked Then weekend = True
                             Case 7
-                                If CheckBox2.Checked Then str_week = True
+                                If CheckBox2.Checked Then weekend = True
                         End Select
-                        If str_week = True Then .Pattern = XlPattern.xlPatternGray25
+                        If weekend = True Then .Pattern = XlPattern.xlPatternGray25
                     End If
                 End With
             Next
@@ -752,12 +752,12 @@ l0:
             Call MRComObject(xlApp)
             xlApp = CreateObject("Excel.Application", "")
             xlApp.Workbooks.Open(OpenFileDialog1.FileName)
-            Dim all_len, fine_len As Integer
-            Dim Sei As String
+            Dim all_len, dir_len As Integer
+            Dim BookName As String
             all_len = OpenFileDialog1.FileName.Length
-            fine_len = OpenFileDialog1.FileName.LastIndexOf("\")
-            Sei = OpenFileDialog1.FileName.Substring(fine_len + 1, all_len - fine_len - 6)
-            Label2.Text = Sei
+            dir_len = OpenFileDialog1.FileName.LastIndexOf("\")
+            BookName = OpenFileDialog1.FileName.Substring(dir_len + 1, all_len - dir_len - 6)
+            Label2.Text = BookName
             xlsheet = CType(xlApp.Worksheets(1), Microsoft.Office.Interop.Excel.Worksheet)
             xlsheet.Application.Visible = True
         End If
@@ -848,10 +848,10 @@ l0:
         Keisen(1) = "点線"
         Keisen(2) = "二重線"
         Keisen(3) = "罫線なし"
-        For i00 As Integer = 0 To 3
-            ComboBox1.Items.Add(Keisen(i00))
-            ComboBox2.Items.Add(Keisen(i00))
-            ComboBox3.Items.Add(Keisen(i00))
+        For i As Integer = 0 To 3
+            ComboBox1.Items.Add(Keisen(i))
+            ComboBox2.Items.Add(Keisen(i))
+            ComboBox3.Items.Add(Keisen(i))
         Next
 
         With ComboBox4.Items
@@ -927,12 +927,12 @@ L0:
         Call MRComObject(xlsheet)
         Call MRComObject(xlBook)
         Call MRComObject(xlApp)
-        Dim zwp As String
-        Dim iString As Integer
-        For iString = 0 To Appform4.ComboBox1.Items.Count - 1
-            zwp = zwp + Appform4.ComboBox1.Items.Item(iString) & ","
+        Dim strComents As String
+        Dim i As Integer
+        For i = 0 To Appform4.ComboBox1.Items.Count - 1
+            strComents = strComents + Appform4.ComboBox1.Items.Item(i) & ","
         Next
-        AppSettings.F4Combo = zwp
+        AppSettings.F4Combo = strComents
     End Sub
 
     Private Sub Form1_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
