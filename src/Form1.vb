@@ -350,7 +350,7 @@ l0:
                         myCnt = 0
                         For OutNum = 0 To ColSa - 1
                             With xlApp.Cells(row, col + OutNum).Interior
-                                If .Pattern.ToString = XlPattern.xlPatternGray25 Then
+                                If .Pattern = XlPattern.xlPatternGray25 Then
                                     myCnt = myCnt + 1
                                 End If
                             End With
@@ -501,9 +501,9 @@ l0:
             For i = 1 To DataCnt
                 With xlApp.Cells(MotoSelRow + i, myCol).Interior
 
-                    If .Pattern.ToString = XlPattern.xlPatternNone Then
+                    If .Pattern = XlPattern.xlPatternNone Then
                         .Pattern = XlPattern.xlPatternGray25
-                    ElseIf .Pattern.ToString = XlPattern.xlPatternGray25 Then
+                    ElseIf .Pattern = XlPattern.xlPatternGray25 Then
                         .Pattern = XlPattern.xlPatternNone
                     End If
 
@@ -638,10 +638,10 @@ l0:
             If CheckBox6.Checked = True Then
                 For my = 1 To DataCnt
                     With xlApp.Cells(MotoSelRow + my, MotoSelCol + i).Borders(XlBordersIndex.xlEdgeLeft)
-                        If .LineStyle.ToString = XlLineStyle.xlDash _
-                        Or .LineStyle.ToString = XlLineStyle.xlDot Or _
-                        .LineStyle.ToString = XlLineStyle.xlDouble Or _
-                         .LineStyle.ToString = XlLineStyle.xlLineStyleNone Then
+                        If .LineStyle = XlLineStyle.xlDash _
+                        Or .LineStyle = XlLineStyle.xlDot Or _
+                        .LineStyle = XlLineStyle.xlDouble Or _
+                         .LineStyle = XlLineStyle.xlLineStyleNone Then
                             .LineStyle = XlLineStyle.xlLineStyleNone
                             Select Case strKeisen
                                 Case "破線"
@@ -700,7 +700,7 @@ l0:
         For i = 0 To dkikan - 1
             For my = 1 To DataCnt
                 With xlApp.Cells(MotoSelRow + my, MotoSelCol + i).Interior
-                    If .Pattern.ToString = XlPattern.xlPatternGray25 Then
+                    If .Pattern = XlPattern.xlPatternGray25 Then
                         .Pattern = XlPattern.xlPatternNone
                     End If
 
